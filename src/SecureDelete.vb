@@ -8,14 +8,14 @@ Public Class SecureDelete
         Butstop.Enabled = True
 
         ' The erase runs on its own thread so the form stays responsive. Butstop aborts this
-        ' thread.
+        ' thread. It changes the controls through Invoke, on the form's thread that draws them.
         thread = New Thread(AddressOf startdel)
         thread.start()
 
 
     End Sub
     Sub startdel()
-        PBtotal.Value = 0
+        Invoke(New MethodInvoker(Sub() PBtotal.Value = 0))
 
         Dim file As String
 
@@ -24,19 +24,20 @@ Public Class SecureDelete
         Dim t = LV.Items.Count
         If t = 0 Then
 
-            Butstart.Enabled = True
-            Butstop.Enabled = False
+            Invoke(New MethodInvoker(Sub() Butstart.Enabled = True))
+            Invoke(New MethodInvoker(Sub() Butstop.Enabled = False))
             Exit Sub
         End If
         ' Step is an Integer, so 1000 / t is rounded: with 3 items it becomes 333 and the bar ends
         ' at 999. Missing files still take their step.
-        PBtotal.Step = 1000 / t
+        Invoke(New MethodInvoker(Sub() PBtotal.Step = 1000 / t))
 
         rename = CBrename.Checked
         repeat = NUD.Value
 
-        For Each item As ListViewItem In LV.Items
-            PBfile.Value = 0
+        ' A copy of the list is walked, since removing an item changes LV.Items as it goes.
+        For Each item As ListViewItem In New ArrayList(LV.Items)
+            Invoke(New MethodInvoker(Sub() PBfile.Value = 0))
             file = item.Text
 
             If My.Computer.FileSystem.FileExists(file) Then
@@ -52,18 +53,18 @@ Public Class SecureDelete
                     End If
                     ' The item is removed only after a successful erase. On an exception it stays
                     ' listed and the loop goes on to the next file.
-                    item.Remove()
+                    Invoke(New MethodInvoker(AddressOf item.Remove))
 
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                 End Try
 
             End If
-            PBtotal.PerformStep()
+            Invoke(New MethodInvoker(AddressOf PBtotal.PerformStep))
         Next
 
-        Butstart.Enabled = True
-        Butstop.Enabled = False
+        Invoke(New MethodInvoker(Sub() Butstart.Enabled = True))
+        Invoke(New MethodInvoker(Sub() Butstop.Enabled = False))
         MessageBox.Show("Xong")
     End Sub
 
@@ -82,7 +83,7 @@ Public Class SecureDelete
     Sub delfile0(ByVal file As String, ByVal repeat As Integer, ByVal rename As Boolean)
         Dim length As Integer = My.Computer.FileSystem.GetFileInfo(file).Length
         ' NUD's Minimum is 1, so repeat is never 0 here. With repeat = 3 each pass adds 333.
-        PBfile.Step = 1000 / repeat
+        Invoke(New MethodInvoker(Sub() PBfile.Step = 1000 / repeat))
         Dim stream As FileStream
 
         For i As Integer = 1 To repeat
@@ -95,7 +96,7 @@ Public Class SecureDelete
             Next
             stream.Flush()
             stream.Close()
-            PBfile.PerformStep()
+            Invoke(New MethodInvoker(AddressOf PBfile.PerformStep))
 
         Next
         ' Truncating after the overwrite passes leaves a zero-length file, so the old size is gone
@@ -115,7 +116,7 @@ Public Class SecureDelete
 
     Sub delfilerd(ByVal file As String, ByVal repeat As Integer, ByVal rename As Boolean)
         Dim length As Integer = My.Computer.FileSystem.GetFileInfo(file).Length
-        PBfile.Step = 1000 / repeat
+        Invoke(New MethodInvoker(Sub() PBfile.Step = 1000 / repeat))
         Dim rd As New Random
         Dim stream As FileStream
 
@@ -127,7 +128,7 @@ Public Class SecureDelete
             Next
             stream.Flush()
             stream.Close()
-            PBfile.PerformStep()
+            Invoke(New MethodInvoker(AddressOf PBfile.PerformStep))
 
         Next
 
@@ -146,7 +147,7 @@ Public Class SecureDelete
         Dim length As Integer = My.Computer.FileSystem.GetFileInfo(file).Length
         ' Each repeat runs three passes, each with its own step. With repeat = 2, 1000 / 2 / 3
         ' rounds to 167. Six steps give 1002, which PerformStep holds at the Maximum of 1000.
-        PBfile.Step = 1000 / repeat / 3
+        Invoke(New MethodInvoker(Sub() PBfile.Step = 1000 / repeat / 3))
         Dim rd As New Random
         Dim stream As FileStream
         For i As Integer = 1 To repeat
@@ -157,7 +158,7 @@ Public Class SecureDelete
             Next
             stream.Flush()
             stream.Close()
-            PBfile.PerformStep()
+            Invoke(New MethodInvoker(AddressOf PBfile.PerformStep))
 
             stream = System.IO.File.Open(file, FileMode.Open, FileAccess.Write)
 
@@ -166,7 +167,7 @@ Public Class SecureDelete
             Next
             stream.Flush()
             stream.Close()
-            PBfile.PerformStep()
+            Invoke(New MethodInvoker(AddressOf PBfile.PerformStep))
 
             stream = System.IO.File.Open(file, FileMode.Open, FileAccess.Write)
 
@@ -175,7 +176,7 @@ Public Class SecureDelete
             Next
             stream.Flush()
             stream.Close()
-            PBfile.PerformStep()
+            Invoke(New MethodInvoker(AddressOf PBfile.PerformStep))
         Next
         System.IO.File.Open(file, System.IO.FileMode.Truncate).Close()
         If rename = True Then

@@ -1,0 +1,142 @@
+Imports System.Reflection
+Imports System.Threading
+
+' The erase jobs: each method, renaming, a run over several files, its error paths, and Stop.
+Public Class EraseTests
+    Inherits FormTest
+
+    ' A second name of the file's data, in another folder: it shows what the erase did to the
+    ' data after the file's own name is gone.
+    Private Function HardLink(file As String) As String
+        Dim link = Path.Combine(Directory.CreateDirectory(Path.Combine(Dir, "links")).FullName, Path.GetFileName(file))
+        Process.Start("ln", """" & file & """ """ & link & """").WaitForExit()
+        Return link
+    End Function
+
+    Private Function RunErase(f As Global.SecureDelete.SecureDelete, ParamArray files As String()) As Boolean
+        For Each file In files
+            f.LV.Items.Add(file).SubItems.Add("0")
+        Next
+        f.Butstart.PerformClick()
+        Return WaitUntil(Function() Messages.Contains("Xong") AndAlso Not Worker(f).IsAlive)
+    End Function
+
+    Private Function Worker(f As Global.SecureDelete.SecureDelete) As Thread
+        Return f.GetType().GetField("thread", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
+
+    <Fact>
+    Sub QuickTruncatesAndDeletesWithoutRepeatPanel()
+        Dim file = NewFile(Path.Combine("files", "a.txt")), link = HardLink(file)
+        Dim f = Open()
+        f.RB3.Checked = True
+        Assert.False(f.P3.Enabled)
+
+        Assert.True(RunErase(f, file))
+
+        Assert.Equal(0, New FileInfo(link).Length)
+        Assert.Empty(Directory.GetFileSystemEntries(Path.GetDirectoryName(file)))
+        Assert.Equal(0, f.PBfile.Value)
+        f.RB5.Checked = True
+        Assert.True(f.P3.Enabled)
+    End Sub
+
+    ' The file bar takes one step of 1000 / passes a pass (a third of that for DoD's three passes).
+    <Theory>
+    <InlineData("RB4", 3, 999)>
+    <InlineData("RB5", 2, 1000)>
+    <InlineData("RB6", 2, 1000)>
+    Sub OverwriteMethodsRunTheirPassesThenTruncateAndDelete(method As String, passes As Integer, fileBar As Integer)
+        Dim file = NewFile(Path.Combine("files", "a.txt"), 5000), link = HardLink(file)
+        Dim f = Open()
+        CType(f.GB2.Controls(method), RadioButton).Checked = True
+        f.NUD.Value = passes
+
+        Assert.True(RunErase(f, file))
+
+        Assert.Equal(fileBar, f.PBfile.Value)
+        Assert.Equal(0, New FileInfo(link).Length)
+        Assert.False(IO.File.Exists(file))
+        Assert.Equal({"Xong"}, Messages)
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Sub RenameBeforeDeleteDeletesTheFileUnderARandomName(rename As Boolean)
+        Dim file = NewFile(Path.Combine("files", "a.txt"))
+        Dim deleted As New Concurrent.ConcurrentQueue(Of String)
+        Dim watcher As New FileSystemWatcher(Path.GetDirectoryName(file)) With {.EnableRaisingEvents = True}
+        AddHandler watcher.Deleted, Sub(s, e) deleted.Enqueue(e.Name)
+        Dim f = Open()
+        f.CBrename.Checked = rename
+
+        Assert.True(RunErase(f, file))
+
+        Assert.Empty(Directory.GetFileSystemEntries(Path.GetDirectoryName(file)))
+        WaitUntil(Function() deleted.Count = 2, 1)
+        Assert.Equal(If(rename, 2, 1), deleted.Count)
+        Assert.Contains("a.txt", deleted)
+    End Sub
+
+    <Fact>
+    Sub SeveralFilesAreAllErasedInOneRun()
+        Dim files = {NewFile("a"), NewFile("b"), NewFile("c")}
+        Dim f = Open()
+
+        Assert.True(RunErase(f, files))
+
+        Assert.Empty(f.LV.Items)
+        Assert.Empty(Directory.GetFiles(Dir))
+        Assert.Equal(999, f.PBtotal.Value)
+        Assert.True(f.Butstart.Enabled)
+        Assert.False(f.Butstop.Enabled)
+    End Sub
+
+    <Fact>
+    Sub StartWithAnEmptyListDoesNothing()
+        Dim f = Open()
+
+        f.Butstart.PerformClick()
+        WaitUntil(Function() Not Worker(f).IsAlive)
+        Application.DoEvents()
+
+        Assert.True(f.Butstart.Enabled)
+        Assert.False(f.Butstop.Enabled)
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Sub MissingAndLockedFilesStayListedWhileTheRestAreErased()
+        Dim missing = Path.Combine(Dir, "gone"), locked = NewFile("locked"), free = NewFile("free")
+        Dim f = Open()
+        Using hold = IO.File.Open(locked, FileMode.Open, FileAccess.Read, FileShare.None)
+
+            Assert.True(RunErase(f, missing, locked, free))
+
+        End Using
+        Assert.Equal({missing, locked}, f.LV.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Assert.Equal(2, Messages.Count)
+        Assert.True(IO.File.Exists(locked))
+        Assert.False(IO.File.Exists(free))
+        Assert.Equal(999, f.PBtotal.Value)
+    End Sub
+
+    <Fact>
+    Sub StopEndsTheEraseAndKeepsTheCurrentFileListed()
+        Dim file = NewFile("big", 20000000)
+        Dim f = Open()
+        f.NUD.Value = 100
+        f.LV.Items.Add(file).SubItems.Add("0")
+        f.Butstart.PerformClick()
+        WaitUntil(Function() False, 0.2)
+
+        f.Butstop.PerformClick()
+
+        Assert.True(WaitUntil(Function() Not Worker(f).IsAlive))
+        Assert.True(f.Butstart.Enabled)
+        Assert.False(f.Butstop.Enabled)
+        Assert.Equal(file, f.LV.Items(0).Text)
+        Assert.True(IO.File.Exists(file))
+    End Sub
+End Class
