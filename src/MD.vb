@@ -29,14 +29,17 @@ Module MD
         Dim words As New List(Of String)
         Dim st As StreamReader = File.OpenText(My.Application.Info.DirectoryPath & "\Language\" & language & ".txt")
         Dim line As String
-        Do
-        Loop Until st.ReadLine().ToUpper() = "[GENERAL]"
-        line = st.ReadLine()
-        Do Until line Is Nothing OrElse line.StartsWith("[")
-            words.Add(line)
+        Try
+            Do
+            Loop Until st.ReadLine().ToUpper() = "[GENERAL]"
             line = st.ReadLine()
-        Loop
-        st.Close()
+            Do Until line Is Nothing OrElse line.StartsWith("[")
+                words.Add(line)
+                line = st.ReadLine()
+            Loop
+        Finally
+            st.Close()
+        End Try
         Return words.ToArray()
     End Function
 

@@ -8,7 +8,8 @@ Public Class SecureDelete
         Butstop.Enabled = True
 
         ' The erase runs on its own thread so the form stays responsive. Butstop aborts this
-        ' thread. It changes the controls through Invoke, on the form's thread that draws them.
+        ' thread. It reads and changes the controls and shows its messages through Invoke, on the
+        ' form's thread, which owns them and runs the list's add and remove handlers.
         thread = New Thread(AddressOf startdel)
         thread.start()
 
@@ -21,7 +22,7 @@ Public Class SecureDelete
 
         Dim rename As Boolean        'bool
         Dim repeat As Integer   'int
-        Dim t = LV.Items.Count
+        Dim t As Integer = Invoke(New Func(Of Integer)(Function() LV.Items.Count))
         If t = 0 Then
 
             Invoke(New MethodInvoker(Sub() Butstart.Enabled = True))
@@ -32,23 +33,25 @@ Public Class SecureDelete
         ' at 999. Missing files still take their step.
         Invoke(New MethodInvoker(Sub() PBtotal.Step = 1000 / t))
 
-        rename = CBrename.Checked
-        repeat = NUD.Value
+        rename = Invoke(New Func(Of Boolean)(Function() CBrename.Checked))
+        repeat = Invoke(New Func(Of Decimal)(Function() NUD.Value))
 
         ' A copy of the list is walked, since removing an item changes LV.Items as it goes.
-        For Each item As ListViewItem In New ArrayList(LV.Items)
+        For Each item As ListViewItem In Invoke(New Func(Of ArrayList)(Function() New ArrayList(LV.Items)))
             Invoke(New MethodInvoker(Sub() PBfile.Value = 0))
-            file = item.Text
+            ' An item that Butdel has taken off the list since the start is skipped, as a missing
+            ' file is.
+            file = Invoke(New Func(Of String)(Function() If(LV.Items.Contains(item), item.Text, "")))
 
             If My.Computer.FileSystem.FileExists(file) Then
                 Try
-                    If RB3.Checked Then
+                    If Invoke(New Func(Of Boolean)(Function() RB3.Checked)) Then
                         delquick(file, rename)
-                    ElseIf RB4.Checked Then
+                    ElseIf Invoke(New Func(Of Boolean)(Function() RB4.Checked)) Then
                         delfile0(file, repeat, rename)
-                    ElseIf RB5.Checked Then
+                    ElseIf Invoke(New Func(Of Boolean)(Function() RB5.Checked)) Then
                         delfilerd(file, repeat, rename)
-                    ElseIf RB6.Checked Then
+                    ElseIf Invoke(New Func(Of Boolean)(Function() RB6.Checked)) Then
                         delfileDoD(file, repeat, rename)
                     End If
                     ' The item is removed only after a successful erase. On an exception it stays
@@ -56,7 +59,7 @@ Public Class SecureDelete
                     Invoke(New MethodInvoker(AddressOf item.Remove))
 
                 Catch ex As Exception
-                    MessageBox.Show(ex.Message)
+                    Invoke(New MethodInvoker(Sub() MessageBox.Show(ex.Message)))
                 End Try
 
             End If
@@ -65,7 +68,7 @@ Public Class SecureDelete
 
         Invoke(New MethodInvoker(Sub() Butstart.Enabled = True))
         Invoke(New MethodInvoker(Sub() Butstop.Enabled = False))
-        MessageBox.Show("Xong")
+        Invoke(New MethodInvoker(Sub() MessageBox.Show("Xong")))
     End Sub
 
     Sub delquick(ByVal file As String, ByVal rename As Boolean)
@@ -81,7 +84,7 @@ Public Class SecureDelete
         My.Computer.FileSystem.DeleteFile(file)
     End Sub
     Sub delfile0(ByVal file As String, ByVal repeat As Integer, ByVal rename As Boolean)
-        Dim length As Integer = My.Computer.FileSystem.GetFileInfo(file).Length
+        Dim length As Long = My.Computer.FileSystem.GetFileInfo(file).Length
         ' NUD's Minimum is 1, so repeat is never 0 here. With repeat = 3 each pass adds 333.
         Invoke(New MethodInvoker(Sub() PBfile.Step = 1000 / repeat))
         Dim stream As FileStream
@@ -91,11 +94,14 @@ Public Class SecureDelete
             ' length, so the same bytes are overwritten in place and the file does not grow.
             stream = System.IO.File.Open(file, FileMode.Open, FileAccess.Write)
 
-            For j As Integer = 0 To length - 1
-                stream.WriteByte(0)
-            Next
-            stream.Flush()
-            stream.Close()
+            Try
+                For j As Long = 0 To length - 1
+                    stream.WriteByte(0)
+                Next
+                stream.Flush()
+            Finally
+                stream.Close()
+            End Try
             Invoke(New MethodInvoker(AddressOf PBfile.PerformStep))
 
         Next
@@ -115,7 +121,7 @@ Public Class SecureDelete
     End Sub
 
     Sub delfilerd(ByVal file As String, ByVal repeat As Integer, ByVal rename As Boolean)
-        Dim length As Integer = My.Computer.FileSystem.GetFileInfo(file).Length
+        Dim length As Long = My.Computer.FileSystem.GetFileInfo(file).Length
         Invoke(New MethodInvoker(Sub() PBfile.Step = 1000 / repeat))
         Dim rd As New Random
         Dim stream As FileStream
@@ -123,11 +129,14 @@ Public Class SecureDelete
         For i As Integer = 1 To repeat
             stream = System.IO.File.Open(file, FileMode.Open, FileAccess.Write)
 
-            For j As Integer = 0 To length - 1
-                stream.WriteByte(CType(rd.Next(255), Byte))
-            Next
-            stream.Flush()
-            stream.Close()
+            Try
+                For j As Long = 0 To length - 1
+                    stream.WriteByte(CType(rd.Next(255), Byte))
+                Next
+                stream.Flush()
+            Finally
+                stream.Close()
+            End Try
             Invoke(New MethodInvoker(AddressOf PBfile.PerformStep))
 
         Next
@@ -144,7 +153,7 @@ Public Class SecureDelete
     End Sub
 
     Sub delfileDoD(ByVal file As String, ByVal repeat As Integer, ByVal rename As Boolean)
-        Dim length As Integer = My.Computer.FileSystem.GetFileInfo(file).Length
+        Dim length As Long = My.Computer.FileSystem.GetFileInfo(file).Length
         ' Each repeat runs three passes, each with its own step. With repeat = 2, 1000 / 2 / 3
         ' rounds to 167. Six steps give 1002, which PerformStep holds at the Maximum of 1000.
         Invoke(New MethodInvoker(Sub() PBfile.Step = 1000 / repeat / 3))
@@ -153,29 +162,38 @@ Public Class SecureDelete
         For i As Integer = 1 To repeat
             stream = System.IO.File.Open(file, FileMode.Open, FileAccess.Write)
 
-            For j As Integer = 0 To length - 1
-                stream.WriteByte(0)
-            Next
-            stream.Flush()
-            stream.Close()
+            Try
+                For j As Long = 0 To length - 1
+                    stream.WriteByte(0)
+                Next
+                stream.Flush()
+            Finally
+                stream.Close()
+            End Try
             Invoke(New MethodInvoker(AddressOf PBfile.PerformStep))
 
             stream = System.IO.File.Open(file, FileMode.Open, FileAccess.Write)
 
-            For j As Integer = 0 To length - 1
-                stream.WriteByte(255)
-            Next
-            stream.Flush()
-            stream.Close()
+            Try
+                For j As Long = 0 To length - 1
+                    stream.WriteByte(255)
+                Next
+                stream.Flush()
+            Finally
+                stream.Close()
+            End Try
             Invoke(New MethodInvoker(AddressOf PBfile.PerformStep))
 
             stream = System.IO.File.Open(file, FileMode.Open, FileAccess.Write)
 
-            For j As Integer = 0 To length - 1
-                stream.WriteByte(CType(rd.Next(255), Byte))
-            Next
-            stream.Flush()
-            stream.Close()
+            Try
+                For j As Long = 0 To length - 1
+                    stream.WriteByte(CType(rd.Next(255), Byte))
+                Next
+                stream.Flush()
+            Finally
+                stream.Close()
+            End Try
             Invoke(New MethodInvoker(AddressOf PBfile.PerformStep))
         Next
         System.IO.File.Open(file, System.IO.FileMode.Truncate).Close()
@@ -254,22 +272,25 @@ Public Class SecureDelete
         Dim st As StreamReader
 
         st = System.IO.File.OpenText(My.Application.Info.DirectoryPath & "\Language\" & MD.language & ".txt")
-        ' Lines are skipped up to the section header, matched without regard to case, and the line
-        ' after it is skipped too. If the header is absent, ReadLine returns Nothing and the
-        ' exception reaches Form1_Load's handler.
-        Do
-        Loop Until st.ReadLine().ToUpper() = "[SECURE DELETE]"
-        st.ReadLine()
+        Try
+            ' Lines are skipped up to the section header, matched without regard to case, and the
+            ' line after it is skipped too. If the header is absent, ReadLine returns Nothing and
+            ' the exception reaches Form1_Load's handler, after the file is closed.
+            Do
+            Loop Until st.ReadLine().ToUpper() = "[SECURE DELETE]"
+            st.ReadLine()
 
-        Dim ctr As Object
-        ' The eight lines after the header are assigned in this order, so the language file must
-        ' list them in the same order.
-        Dim tmp = New Object() {GB2, RB3, RB4, RB5, RB6, CBrename, Lb1, Lb2}
+            Dim ctr As Object
+            ' The eight lines after the header are assigned in this order, so the language file
+            ' must list them in the same order.
+            Dim tmp = New Object() {GB2, RB3, RB4, RB5, RB6, CBrename, Lb1, Lb2}
 
-        For Each ctr In tmp
-            ctr.text = st.ReadLine().Replace("{ENTER}", MD.xd)
-        Next
-        st.Close()
+            For Each ctr In tmp
+                ctr.text = st.ReadLine().Replace("{ENTER}", MD.xd)
+            Next
+        Finally
+            st.Close()
+        End Try
 
 
         Dim a() As String = MD.loadgeneralword()
@@ -304,6 +325,12 @@ Public Class SecureDelete
             item.SubItems.Add(My.Computer.FileSystem.GetFileInfo(s).Length)
 
         Next
+    End Sub
+
+    ' The erase thread shows its progress and messages on the form through Invoke, which fails
+    ' once the form is closed, so the form stays open until the erase ends or Butstop ends it.
+    Private Sub SecureDelete_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        e.Cancel = thread IsNot Nothing AndAlso thread.IsAlive
     End Sub
 
     Private Sub Butstop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Butstop.Click

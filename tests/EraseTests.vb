@@ -1,7 +1,8 @@
 Imports System.Reflection
 Imports System.Threading
 
-' The erase jobs: each method, renaming, a run over several files, its error paths, and Stop.
+' The erase jobs: each method, renaming, a run over several files, its error paths, Stop, and
+' the list and the window while an erase runs.
 Public Class EraseTests
     Inherits FormTest
 
@@ -18,6 +19,10 @@ Public Class EraseTests
             f.LV.Items.Add(file).SubItems.Add("0")
         Next
         f.Butstart.PerformClick()
+        Return Finished(f)
+    End Function
+
+    Private Function Finished(f As Global.SecureDelete.SecureDelete) As Boolean
         Return WaitUntil(Function() Messages.Contains("Xong") AndAlso Not Worker(f).IsAlive)
     End Function
 
@@ -122,14 +127,23 @@ Public Class EraseTests
         Assert.Equal(999, f.PBtotal.Value)
     End Sub
 
-    <Fact>
-    Sub StopEndsTheEraseAndKeepsTheCurrentFileListed()
-        Dim file = NewFile("big", 20000000)
-        Dim f = Open()
-        f.NUD.Value = 100
-        f.LV.Items.Add(file).SubItems.Add("0")
+    ' Lists a big file (20 MB, erased in 20 passes) before the other files, starts the erase and
+    ' waits until its first pass is done.
+    Private Function StartBigErase(f As Global.SecureDelete.SecureDelete, ParamArray more As String()) As String
+        Dim big = NewFile("big", 20000000)
+        f.NUD.Value = 20
+        For Each file In {big}.Concat(more)
+            f.LV.Items.Add(file).SubItems.Add("0")
+        Next
         f.Butstart.PerformClick()
-        WaitUntil(Function() False, 0.2)
+        WaitUntil(Function() f.PBfile.Value > 0)
+        Return big
+    End Function
+
+    <Fact>
+    Sub StopEndsTheEraseAndKeepsTheCurrentFileListedForTheNextStart()
+        Dim f = Open()
+        Dim file = StartBigErase(f)
 
         f.Butstop.PerformClick()
 
@@ -138,5 +152,34 @@ Public Class EraseTests
         Assert.False(f.Butstop.Enabled)
         Assert.Equal(file, f.LV.Items(0).Text)
         Assert.True(IO.File.Exists(file))
+        f.NUD.Value = 1
+        Assert.True(RunErase(f))
+        Assert.False(IO.File.Exists(file))
+    End Sub
+
+    <Fact>
+    Sub TheFormStaysOpenUntilTheEraseEnds()
+        Dim f = Open()
+        Dim file = StartBigErase(f)
+
+        f.Close()
+
+        Assert.True(f.Visible)
+        Assert.True(Finished(f))
+        Assert.False(IO.File.Exists(file))
+    End Sub
+
+    <Fact>
+    Sub AFileTakenOffTheListDuringAnEraseIsKept()
+        Dim kept = NewFile("kept")
+        Dim f = Open()
+        Dim big = StartBigErase(f, kept)
+
+        f.LV.Items(1).Selected = True
+        f.Butdel.PerformClick()
+
+        Assert.True(Finished(f))
+        Assert.False(IO.File.Exists(big))
+        Assert.True(IO.File.Exists(kept))
     End Sub
 End Class
