@@ -250,7 +250,7 @@ Public Class SecureDelete
         End If
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SecureDelete_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         MD.SetProcessWorkingSetSize()
 
         Me.Icon = My.Resources.securedelete
@@ -275,7 +275,7 @@ Public Class SecureDelete
         Try
             ' Lines are skipped up to the section header, matched without regard to case, and the
             ' line after it is skipped too. If the header is absent, ReadLine returns Nothing and
-            ' the exception reaches Form1_Load's handler, after the file is closed.
+            ' the exception reaches SecureDelete_Load's handler, after the file is closed.
             Do
             Loop Until st.ReadLine().ToUpper() = "[SECURE DELETE]"
             st.ReadLine()
