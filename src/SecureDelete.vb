@@ -317,9 +317,9 @@ Public Class SecureDelete
     End Sub
 
     Private Sub LV_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles LV.DragDrop
-        Dim SomeString = CType(e.Data.GetData(DataFormats.FileDrop), String())
+        Dim files = CType(e.Data.GetData(DataFormats.FileDrop), String())
         Dim item As ListViewItem
-        For Each s As String In SomeString
+        For Each s As String In files
 
             item = LV.Items.Add(s)
             item.SubItems.Add(My.Computer.FileSystem.GetFileInfo(s).Length)
