@@ -29,9 +29,9 @@ Public Class SecureDelete
             Invoke(New MethodInvoker(Sub() Butstop.Enabled = False))
             Exit Sub
         End If
-        ' Step is an Integer, so 1000 / t is rounded: with 3 items it becomes 333 and the bar ends
-        ' at 999. Missing files still take their step.
-        Invoke(New MethodInvoker(Sub() PBtotal.Step = 1000 / t))
+        ' Step is an Integer, so Maximum / t is rounded: with 3 items 1000 / 3 becomes 333 and the
+        ' bar ends at 999. Missing files still take their step.
+        Invoke(New MethodInvoker(Sub() PBtotal.Step = PBtotal.Maximum / t))
 
         rename = Invoke(New Func(Of Boolean)(Function() CBrename.Checked))
         repeat = Invoke(New Func(Of Decimal)(Function() NUD.Value))
@@ -86,7 +86,7 @@ Public Class SecureDelete
     Sub delfile0(ByVal file As String, ByVal repeat As Integer, ByVal rename As Boolean)
         Dim length As Long = My.Computer.FileSystem.GetFileInfo(file).Length
         ' NUD's Minimum is 1, so repeat is never 0 here. With repeat = 3 each pass adds 333.
-        Invoke(New MethodInvoker(Sub() PBfile.Step = 1000 / repeat))
+        Invoke(New MethodInvoker(Sub() PBfile.Step = PBfile.Maximum / repeat))
         Dim stream As FileStream
 
         For i As Integer = 1 To repeat
@@ -122,7 +122,7 @@ Public Class SecureDelete
 
     Sub delfilerd(ByVal file As String, ByVal repeat As Integer, ByVal rename As Boolean)
         Dim length As Long = My.Computer.FileSystem.GetFileInfo(file).Length
-        Invoke(New MethodInvoker(Sub() PBfile.Step = 1000 / repeat))
+        Invoke(New MethodInvoker(Sub() PBfile.Step = PBfile.Maximum / repeat))
         Dim rd As New Random
         Dim stream As FileStream
 
@@ -156,7 +156,7 @@ Public Class SecureDelete
         Dim length As Long = My.Computer.FileSystem.GetFileInfo(file).Length
         ' Each repeat runs three passes, each with its own step. With repeat = 2, 1000 / 2 / 3
         ' rounds to 167. Six steps give 1002, which PerformStep holds at the Maximum of 1000.
-        Invoke(New MethodInvoker(Sub() PBfile.Step = 1000 / repeat / 3))
+        Invoke(New MethodInvoker(Sub() PBfile.Step = PBfile.Maximum / repeat / 3))
         Dim rd As New Random
         Dim stream As FileStream
         For i As Integer = 1 To repeat
